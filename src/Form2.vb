@@ -31,6 +31,9 @@ Public Class Form2
 
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        ' Form3's grid is cleared first so rows from an earlier click are not kept alongside the
+        ' new ones.
+        Form3.DataGridView1.Rows.Clear()
         CreateLatitude()
         AddLatitude()
         Form3.Show()
@@ -190,8 +193,13 @@ Public Class Form2
             End If
         End If
 
-        Application.Exit()
+        ' Mono's Application.Exit raises Closing on this form again; only the first pass exits.
+        If Not exiting Then
+            exiting = True
+            Application.Exit()
+        End If
     End Sub
+    Private exiting As Boolean
 
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         ' This writes FeneTable.dxf next to the executable, replacing any earlier export. A city

@@ -31,9 +31,10 @@ Module Module1
     ''' <summary>
     ''' Each entry has six ';' fields: place, province, two decimal values, a class code and Yes/No.
     ''' The province keeps a trailing space and the class code can carry a letter (e.g. "5H "), so
-    ''' every field stays text. The list is not cleared first, so a second call doubles it.
+    ''' every field stays text. The list is cleared first, so repeated calls keep one entry a place.
     ''' </summary>
     Sub CreateLatitude()
+        ListCreateLatitude.Clear()
         ListCreateLatitude.Add("Aberdeen;Eastern Cape ;24.062;32.476;1;No")
         ListCreateLatitude.Add("Acornhoek;Mpumalanga ;31.005;24.597;5;No")
         ListCreateLatitude.Add("Addo;Eastern Cape ;25.69;33.541;5;Yes")
@@ -430,7 +431,7 @@ Module Module1
 
     ''' <summary>
     ''' Fills Form3's grid with one row per entry, split on ';' into six cells. Rows are appended
-    ''' without clearing, so this and CreateLatitude must each run only once or entries repeat.
+    ''' without clearing, so Button1_Click clears the grid before calling this again.
     ''' </summary>
     Sub AddLatitude()
         Form3.DataGridView1.DefaultCellStyle.SelectionBackColor = Color.White
@@ -478,7 +479,7 @@ Module Module1
         Dim s As String = "Orientation"
         Dim Items As String = ""
         Dim strArr() As String
-        Form3.Text = s
+        Form4.Text = s
         For i As Integer = 0 To ListCreateOrientation.Count - 1
             Items = ListCreateOrientation(i).ToString
             strArr = Split(Items, ";")
@@ -878,14 +879,14 @@ Module Module1
         ' matches, POSTpath keeps its previous value.
         Dim programName As String = System.IO.Path.GetFileNameWithoutExtension(Application.ExecutablePath).ToLower()
         If programName.Contains("fenestration") Then
-            POSTpath = "https://licensing.example/programs/branovia/fenestration/"
+            POSTpath = My.Settings.LicenseServer & "branovia/fenestration/"
         End If
         If programName.Contains("electrical") Then
-            POSTpath = "https://licensing.example/programs/branovia/electrical/"
+            POSTpath = My.Settings.LicenseServer & "branovia/electrical/"
         End If
         If programName.Contains(" ") Then
             Dim new_String1 As String = programName.Replace(" ", "-")
-            POSTpath = "https://licensing.example/programs/" & new_String1 & "/"
+            POSTpath = My.Settings.LicenseServer & new_String1 & "/"
         End If
         ' Three comma-separated values go in one form field: TextBox4, PCID, TextBox5. They are
         ' sent as typed, without URL encoding.
@@ -1075,7 +1076,7 @@ Module Module1
         CheckPCID()
         Dim dt As DateTime = DateTime.Now
         Dim dateString As String = dt.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture)
-        POSTpath = "https://licensing.example/programs/branovia/fenestration/"
+        POSTpath = My.Settings.LicenseServer & "branovia/fenestration/"
         Dim POSTstring As String
         ' The fourth field is sent only when TextBox2 is non-empty; an empty status sends three
         ' fields.
@@ -1158,14 +1159,14 @@ Module Module1
     Sub DeleteEntry()
         Dim programName As String = System.IO.Path.GetFileNameWithoutExtension(Application.ExecutablePath).ToLower()
         If programName.Contains("fenestration") Then
-            POSTpath = "https://licensing.example/programs/branovia/fenestration/"
+            POSTpath = My.Settings.LicenseServer & "branovia/fenestration/"
         End If
         If programName.Contains("electrical") Then
-            POSTpath = "https://licensing.example/programs/branovia/electrical/"
+            POSTpath = My.Settings.LicenseServer & "branovia/electrical/"
         End If
         If programName.Contains(" ") Then
             Dim new_String1 As String = programName.Replace(" ", "-")
-            POSTpath = "https://licensing.example/programs/" & new_String1 & "/"
+            POSTpath = My.Settings.LicenseServer & new_String1 & "/"
         End If
         ' setup POST form fields
         Dim POSTstring = "DeleteEntry=" & Form1.TextBox4.Text & "," & PCID & "," & Form1.TextBox5.Text

@@ -1,0 +1,14 @@
+''' <summary>
+''' The request window for a trial or a new licence. Message disables Form1 before showing it, so
+''' closing it enables Form1 again.
+''' </summary>
+Public Class Form6
+
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        RequestLicense()
+    End Sub
+
+    Private Sub Form6_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        Form1.Enabled = True
+    End Sub
+End Class

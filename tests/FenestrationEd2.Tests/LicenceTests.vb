@@ -1,0 +1,169 @@
+Imports System.ComponentModel
+Imports System.Reflection
+Imports System.Text.RegularExpressions
+Imports Fenestration__Ed2
+Imports Fenestration__Ed2.My
+
+''' <summary>Jobs 1 to 5, 12 and 13: the licence window and what it starts.</summary>
+<Collection("program")>
+Public Class LicenceTests
+
+    ''' <summary>The default instances are kept a thread, so they are read on the UI thread.</summary>
+    Private Shared ReadOnly Property Forms As MyProject.MyForms
+        Get
+            Return MyProject.Forms
+        End Get
+    End Property
+
+    Public Sub New()
+        Stand.NewStart()
+    End Sub
+
+    <Fact>
+    Sub Start_WithoutSavedLicence_ShowsLicenceWindowAndKeepsForm2Hidden()
+        Ui.Run(Sub()
+                   Checklicense()
+                   Forms.Form2.Show()
+                   Assert.True(Forms.Form1.Visible)
+                   Assert.False(Forms.Form2.Visible)
+               End Sub)
+        Assert.Empty(Stand.Posts())
+    End Sub
+
+    <Fact>
+    Sub Start_WithSavedLicence_ChecksItAtOnce()
+        MySettings.Default.p = "ORD-7"
+        MySettings.Default.l = "ann@example.com"
+        Ui.Run(Sub() Checklicense())
+        Assert.Equal("/branovia/fenestration/ SendPCID=ORD-7," & MySettings.Default.PC_ID & ",ann@example.com", Stand.Posts(1).Single())
+        Assert.Equal({"Invalid Order No!"}, Ui.Messages)
+    End Sub
+
+    <Fact>
+    Sub Activate_IsRefusedAndLeavesForm2Hidden()
+        Ui.Run(Sub()
+                   Forms.Form2.Show()
+                   Forms.Form1.Show()
+                   Forms.Form1.TextBox4.Text = "ORD-1"
+                   Forms.Form1.TextBox5.Text = "bob@example.com"
+                   Forms.Form1.Button2.PerformClick()
+                   Assert.False(Forms.Form2.Visible)
+                   Assert.True(Forms.Form1.Visible)
+               End Sub)
+        Assert.Equal({"Invalid Order No!"}, Ui.Messages)
+        Assert.Equal("0", MySettings.Default.s)
+        Assert.Equal("", MySettings.Default.p)
+        Assert.StartsWith("/branovia/fenestration/ SendPCID=ORD-1,", Stand.Posts(1).Single())
+    End Sub
+
+    <Fact>
+    Sub Activate_WithBothBoxesEmpty_PostsNothing()
+        Ui.Run(Sub()
+                   Forms.Form1.Show()
+                   Forms.Form1.TextBox1.Text = "old"
+                   Forms.Form1.Button2.PerformClick()
+                   Assert.Equal("", Forms.Form1.TextBox1.Text)
+               End Sub)
+        Assert.Empty(Stand.Posts())
+        Assert.Empty(Ui.Messages)
+    End Sub
+
+    <Fact>
+    Sub RequestTrial_ShowsRefusalClosesForm6AndGivesForm1Back()
+        Ui.Answer("Yes")
+        Ui.Run(Sub()
+                   Forms.Form1.Show()
+                   Forms.Form1.Button1.PerformClick()
+                   Assert.False(Forms.Form1.Enabled)
+                   Forms.Form6.TextBox1.Text = "Ann"
+                   Forms.Form6.TextBox2.Text = "ann@example.com"
+                   Forms.Form6.Button1.PerformClick()
+                   Assert.True(Forms.Form1.Enabled)
+                   Assert.False(Application.OpenForms.OfType(Of Form6)().Any())
+               End Sub)
+        Assert.Equal("/branovia/fenestration/ EmailBH=Ann,ann@example.com," & MySettings.Default.PC_ID, Stand.Posts(1).Single())
+        Assert.Equal("Request refused: this server grants no licences.", Ui.Messages.Last())
+    End Sub
+
+    <Fact>
+    Sub RequestSerialNumber_PutsOrderNumberOnClipboardOrClearsIt()
+        For Each orderNo In {"ORD-9", ""}
+            Ui.Answer("Yes")
+            Ui.Run(Sub()
+                       Forms.Form1.Show()
+                       Clipboard.SetText("before")
+                       Forms.Form1.TextBox4.Text = orderNo
+                       Try
+                           Forms.Form1.Button3.PerformClick()
+                       Catch ex As Win32Exception
+                           ' Mono can't hand an address to the desktop here; the hand-off was reached.
+                       End Try
+                       Assert.Equal(orderNo, Clipboard.GetText())
+                   End Sub)
+        Next
+        Assert.Equal("Would you like to request a serial number?", Ui.Messages.Last())
+    End Sub
+
+    <Fact>
+    Sub Deactivate_PostsRemovalUnlocksBoxesAndRemovesPaletteAndWorkingFiles()
+        Dim working = {"Fene.txt", "Orient.txt", "F1.txt", "F2.txt", "FeneTable.dxf"}.Select(Function(f) Path.Combine(Stand.Folder, f)).ToList()
+        working.Add(Path.Combine(Stand.Palettes, "XA2 - Fenestrations.atc"))
+        For Each f In working
+            File.WriteAllText(f, "x")
+        Next
+        working.Add(Path.Combine(Stand.Folder, "netDxf.dll"))
+        MySettings.Default.p = "ORD-2"
+        MySettings.Default.l = "cy@example.com"
+        Ui.Run(Sub()
+                   Forms.Form1.Show()
+                   Forms.Form1.TextBox4.Text = "ORD-2"
+                   Forms.Form1.TextBox5.Text = "cy@example.com"
+                   Forms.Form1.TextBox4.Enabled = False
+                   Forms.Form1.TextBox5.Enabled = False
+                   Forms.Form1.Button2.Text = "Deactivate"
+                   Forms.Form1.Button2.PerformClick()
+                   Assert.Equal("Activate", Forms.Form1.Button2.Text)
+                   Assert.True(Forms.Form1.TextBox4.Enabled AndAlso Forms.Form1.TextBox5.Enabled)
+               End Sub)
+        Assert.Equal("/branovia/fenestration/ DeleteEntry=ORD-2," & MySettings.Default.PC_ID & ",cy@example.com", Stand.Posts(1).Single())
+        Assert.Equal("", MySettings.Default.p & MySettings.Default.l)
+        Assert.All(working, Sub(f) Assert.False(File.Exists(f), f))
+    End Sub
+
+    <Fact>
+    Sub CheckPCID_GivesTheVolumeSerialAsHexPairs()
+        CheckPCID()
+        Dim first = MySettings.Default.PC_ID
+        Assert.Matches("^[0-9A-F]{1,2}(-[0-9A-F]{2}){0,3}$", first)
+        CheckPCID()
+        Assert.Equal(first, MySettings.Default.PC_ID)
+        Assert.NotEqual("FF-FF-FF-FF", first)
+    End Sub
+
+    <Fact>
+    Sub MoreOptions_DisablesForm2UntilForm1Closes()
+        Dim form = Stand.ShowForm2("'W1','1500','900','HINGED','715','175', 180,'5.93','0.57'", "45,'250'")
+        Ui.Run(Sub()
+                   Stand.Raise(form.Panel1, "OnDoubleClick", EventArgs.Empty)
+                   Assert.False(form.Enabled)
+                   Assert.True(Forms.Form1.Visible AndAlso Forms.Form1.TopMost)
+                   Forms.Form1.Close()
+                   Assert.True(form.Enabled)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Sub RequestActivation_AsksThenHandsOnAndGivesForm2Back()
+        Dim form = Stand.ShowForm2("'W1','1500','900','HINGED','715','175', 180,'5.93','0.57'", "45,'250'")
+        Ui.Answer("Yes")
+        Ui.Run(Sub()
+                   Try
+                       Stand.Raise(form.Label10, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+                   Catch ex As TargetInvocationException When TypeOf ex.InnerException Is Win32Exception
+                       ' Mono can't hand an address to the desktop here; the hand-off was reached.
+                   End Try
+                   Assert.True(form.Enabled)
+               End Sub)
+        Assert.Equal("Request Activation?", Ui.Messages.Last())
+    End Sub
+End Class
