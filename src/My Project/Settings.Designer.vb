@@ -123,16 +123,13 @@ Namespace My
             End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(),
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
          Global.System.Configuration.DefaultSettingValueAttribute("https://licensing.example/programs/")>
-        Public Property LicenseServer() As String
+        Public ReadOnly Property LicenseServer() As String
             Get
                 Return CType(Me("LicenseServer"), String)
             End Get
-            Set
-                Me("LicenseServer") = Value
-            End Set
         End Property
     End Class
 End Namespace

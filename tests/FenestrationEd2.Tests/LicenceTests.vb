@@ -20,12 +20,15 @@ Public Class LicenceTests
     End Sub
 
     <Fact>
-    Sub Start_WithoutSavedLicence_ShowsLicenceWindowAndKeepsForm2Hidden()
+    Sub Start_WithoutSavedLicence_ShowsLicenceWindowAndKeepsForm2HiddenUntilItCloses()
         Ui.Run(Sub()
                    Checklicense()
-                   Forms.Form2.Show()
+                   Dim main = Forms.Form2
+                   main.Show()
                    Assert.True(Forms.Form1.Visible)
-                   Assert.False(Forms.Form2.Visible)
+                   Assert.False(main.Visible)
+                   Forms.Form1.Close()
+                   Assert.True(main.IsDisposed)
                End Sub)
         Assert.Empty(Stand.Posts())
     End Sub

@@ -31,7 +31,7 @@ Public Class Stand
                                               End Sub
         server.BeginOutputReadLine()
         Posts(1)
-        MySettings.Default.LicenseServer = "http://127.0.0.1:" & port & "/"
+        MySettings.Default("LicenseServer") = "http://127.0.0.1:" & port & "/"
         ' The address GetLicenseInPost and DeleteEntry choose for the program's own name
         ' (FenestrationEd2); under the test host the executable has another name.
         GetType(Module1).GetField("POSTpath", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, MySettings.Default.LicenseServer & "branovia/fenestration/")
@@ -53,10 +53,9 @@ Public Class Stand
         server.Kill()
     End Sub
 
+    ''' <summary>Run in this process, whose registry reads keep what they have read once.</summary>
     Shared Sub CadHost(product As String)
-        Dim p = Process.Start(New ProcessStartInfo("mono", "CadHost.exe """ & product & """ """ & Folder & """") With {
-            .UseShellExecute = False, .RedirectStandardOutput = True, .WorkingDirectory = Folder})
-        p.WaitForExit()
+        Assembly.LoadFrom(Path.Combine(Folder, "CadHost.exe")).EntryPoint.Invoke(Nothing, {New String() {product, Folder}})
     End Sub
 
     ''' <summary>The lines the stand-in has printed, after waiting a little for the expected count.</summary>
@@ -75,9 +74,9 @@ Public Class Stand
     ''' <summary>A new start of the program: forms gone, settings at their defaults, lists empty.</summary>
     Shared Sub NewStart()
         Ui.Run(Sub()
-                   For Each f In Application.OpenForms.Cast(Of Form)().ToArray()
-                       f.Dispose()
-                   Next
+                   With MyProject.Forms
+                       .Form1 = Nothing : .Form2 = Nothing : .Form3 = Nothing : .Form4 = Nothing : .Form5 = Nothing : .Form6 = Nothing
+                   End With
                End Sub)
         For Each name In {"ListChangeRunCalcFene", "ListChangeRunCalcOrient"}
             CType(GetType(Module1).GetField(name, BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), List(Of String)).Clear()
@@ -95,8 +94,9 @@ Public Class Stand
     ''' Writes the CAD plug-in's files and shows Form2 behind the licence check, as a licensed start
     ''' does: setting s is "1" in memory only.
     ''' </summary>
-    Shared Function ShowForm2(fene As String, orient As String) As Form2
+    Shared Function ShowForm2(fene As String, orient As String, Optional location As String = "") As Form2
         NewStart()
+        MySettings.Default.Location = location
         File.WriteAllText(Path.Combine(Folder, "Fene.txt"), fene)
         File.WriteAllText(Path.Combine(Folder, "Orient.txt"), orient)
         Dim form As Form2 = Nothing
