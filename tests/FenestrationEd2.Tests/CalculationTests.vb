@@ -1,7 +1,4 @@
 Imports System.Globalization
-Imports System.Reflection
-Imports Fenestration__Ed2
-Imports Fenestration__Ed2.My
 
 ''' <summary>Jobs 6 to 11, 14 and 15: the calculation window, begun behind the licence check.</summary>
 <Collection("program")>
@@ -68,7 +65,7 @@ Public Class CalculationTests
     End Sub
 
     <Fact>
-    Sub TableC1_ListsEveryPlaceOnceTitledLatitude()
+    Sub TableC1_ListsEveryPlaceOnceTitledLatitudeAndClosingItKeepsTheTowns()
         Dim form = Stand.ShowForm2(Fene, Orient)
         Ui.Run(Sub()
                    form.Button1.PerformClick()
@@ -79,11 +76,14 @@ Public Class CalculationTests
                    Assert.Equal(6, grid.ColumnCount)
                    Assert.Equal(form.ComboBox1.Items.Count, grid.RowCount)
                    Assert.Equal(grid.RowCount, grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells(0).Value & r.Cells(1).Value).Distinct().Count())
+                   Forms.Form3.Close()
+                   form.ComboBox1.SelectedItem = "Durban"
+                   Assert.Equal("29.847", form.TextBox1.Text)
                End Sub)
     End Sub
 
     <Fact>
-    Sub Table4_ListsTenBandsAndLeavesTableC1Title()
+    Sub Table4_ListsTenBandsLeavesTableC1TitleAndClosingItKeepsTheBands()
         Dim form = Stand.ShowForm2(Fene, Orient)
         Ui.Run(Sub()
                    form.Button1.PerformClick()
@@ -91,6 +91,9 @@ Public Class CalculationTests
                    Assert.True(Forms.Form4.Visible)
                    Assert.Equal({10, 4}, {Forms.Form4.DataGridView1.RowCount, Forms.Form4.DataGridView1.ColumnCount})
                    Assert.Equal({"Latitude", "Orientation"}, {Forms.Form3.Text, Forms.Form4.Text})
+                   Forms.Form4.Close()
+                   form.ComboBox1.SelectedItem = "Durban"
+                   Assert.Equal("W1 1.35 N 0.46 494.5 4.40 0.44 !10 !11 !12 !13", Rows(form)(0))
                End Sub)
     End Sub
 

@@ -1,8 +1,4 @@
 Imports System.ComponentModel
-Imports System.Reflection
-Imports System.Text.RegularExpressions
-Imports Fenestration__Ed2
-Imports Fenestration__Ed2.My
 
 ''' <summary>Jobs 1 to 5, 12 and 13: the licence window and what it starts.</summary>
 <Collection("program")>

@@ -1,8 +1,5 @@
 Imports System.Net
 Imports System.Net.Sockets
-Imports System.Reflection
-Imports Fenestration__Ed2
-Imports Fenestration__Ed2.My
 
 ''' <summary>
 ''' What every test starts from: the licence server stand-in running and the LicenseServer setting

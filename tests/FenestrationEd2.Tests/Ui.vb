@@ -1,5 +1,4 @@
 Imports System.Collections.Concurrent
-Imports System.Reflection
 Imports System.Runtime.ExceptionServices
 Imports System.Threading
 
