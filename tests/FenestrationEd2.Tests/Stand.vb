@@ -20,7 +20,7 @@ Public Class Stand
         Dim port = CType(probe.LocalEndpoint, IPEndPoint).Port
         probe.Stop()
         server = Process.Start(New ProcessStartInfo("mono", "LicenseServer.exe " & port) With {
-            .UseShellExecute = False, .RedirectStandardOutput = True, .WorkingDirectory = Folder})
+            .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True, .WorkingDirectory = Folder})
         AddHandler server.OutputDataReceived, Sub(s, e)
                                                   SyncLock printed
                                                       If e.Data IsNot Nothing Then printed.Add(e.Data)
