@@ -12,12 +12,6 @@ Public Class CalculationTests
         "'W4','2000.00','1500.00','DOOR','900.00','150.00', 180,'4.40','0.44'" & vbLf
     Private Const Orient As String = "90,'20'"
 
-    Private Shared ReadOnly Property Forms As MyProject.MyForms
-        Get
-            Return MyProject.Forms
-        End Get
-    End Property
-
     ''' <summary>Tag, area, direction, factor, max, U limit and SHGC limit of each row, and the marked cells.</summary>
     Private Shared Function Rows(form As Form2) As String()
         Return form.DataGridView1.Rows.Cast(Of DataGridViewRow)().Select(

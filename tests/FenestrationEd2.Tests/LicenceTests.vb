@@ -4,13 +4,6 @@ Imports System.ComponentModel
 <Collection("program")>
 Public Class LicenceTests
 
-    ''' <summary>The default instances are kept a thread, so they are read on the UI thread.</summary>
-    Private Shared ReadOnly Property Forms As MyProject.MyForms
-        Get
-            Return MyProject.Forms
-        End Get
-    End Property
-
     Public Sub New()
         Stand.NewStart()
     End Sub

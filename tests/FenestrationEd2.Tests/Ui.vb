@@ -15,6 +15,13 @@ Friend Module Ui
     Private ReadOnly work As New BlockingCollection(Of Action)
     Private uiThread As Thread
 
+    ''' <summary>The program's default form instances, which are kept a thread: read them on the UI thread.</summary>
+    ReadOnly Property Forms As MyProject.MyForms
+        Get
+            Return MyProject.Forms
+        End Get
+    End Property
+
     Sub Answer(ParamArray texts() As String)
         For Each t In texts
             answers.Enqueue(t)
