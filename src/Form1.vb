@@ -18,12 +18,12 @@ Public Class Form1
 
     ''' <summary>
     ''' Form2 is given back when it shows. While it is hidden (no licence) nothing else is on
-    ''' screen, so closing it, the main form, ends the program.
+    ''' screen, so closing it, the main form, ends the program. Message may have disabled it,
+    ''' and Mono doesn't close a disabled form, so it is enabled first.
     ''' </summary>
     Private Sub Form1_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
-        If Form2.Visible Then
-            Form2.Enabled = True
-        Else
+        Form2.Enabled = True
+        If Not Form2.Visible Then
             Form2.Close()
         End If
     End Sub

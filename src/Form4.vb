@@ -10,4 +10,14 @@ Public Class Form4
             Hide()
         End If
     End Sub
+
+    ' Mono sets TopMost on a window only once it is shown and drops it when the window is hidden,
+    ' and the window manager then stacks it under the TopMost Form2: set again, brought in front.
+    Private Sub Form4_VisibleChanged(sender As Object, e As EventArgs) Handles Me.VisibleChanged
+        If Visible Then
+            TopMost = False
+            TopMost = True
+            Activate()
+        End If
+    End Sub
 End Class

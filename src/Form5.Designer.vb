@@ -45,6 +45,7 @@ Partial Class Form5
         Me.Name = "Form5"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Options"
+        Me.TopMost = True
         Me.ResumeLayout(False)
 
     End Sub

@@ -83,6 +83,7 @@ Partial Class Form6
         Me.Name = "Form6"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Request License"
+        Me.TopMost = True
         Me.ResumeLayout(False)
         Me.PerformLayout()
 

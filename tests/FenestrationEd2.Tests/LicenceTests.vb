@@ -10,15 +10,26 @@ Public Class LicenceTests
 
     <Fact>
     Sub Start_WithoutSavedLicence_ShowsLicenceWindowAndKeepsForm2HiddenUntilItCloses()
-        Ui.Run(Sub()
-                   Checklicense()
-                   Dim main = Forms.Form2
-                   main.Show()
-                   Assert.True(Forms.Form1.Visible)
-                   Assert.False(main.Visible)
-                   Forms.Form1.Close()
-                   Assert.True(main.IsDisposed)
-               End Sub)
+        ' No saved settings file: the first start never assigns s, and the next reads what it saved.
+        Dim local = Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData))
+        For Each saved In local.GetDirectories().SelectMany(Function(d) d.GetDirectories("FenestrationEd2.Tests_*"))
+            saved.Delete(True)
+        Next
+        MySettings.Default.Reload()
+        For start = 1 To 2
+            Ui.Run(Sub()
+                       Checklicense()
+                       Dim main = Forms.Form2
+                       main.Show()
+                       Assert.True(Forms.Form1.Visible)
+                       Assert.False(main.Visible)
+                       Forms.Form1.Close()
+                       Assert.True(main.IsDisposed)
+                   End Sub)
+            MySettings.Default.Save()
+            MySettings.Default.Reload()
+            Assert.Equal("0", MySettings.Default.s)
+        Next
         Assert.Empty(Stand.Posts())
     End Sub
 
@@ -64,14 +75,19 @@ Public Class LicenceTests
     Sub RequestTrial_ShowsRefusalClosesForm6AndGivesForm1Back()
         Ui.Answer("Yes")
         Ui.Run(Sub()
+                   Dim main = Forms.Form2
+                   main.Show()
                    Forms.Form1.Show()
                    Forms.Form1.Button1.PerformClick()
                    Assert.False(Forms.Form1.Enabled)
+                   Assert.True(Forms.Form6.Visible AndAlso Forms.Form6.TopMost)
                    Forms.Form6.TextBox1.Text = "Ann"
                    Forms.Form6.TextBox2.Text = "ann@example.com"
                    Forms.Form6.Button1.PerformClick()
                    Assert.True(Forms.Form1.Enabled)
                    Assert.False(Application.OpenForms.OfType(Of Form6)().Any())
+                   Forms.Form1.Close()
+                   Assert.True(main.IsDisposed)
                End Sub)
         Assert.Equal("/branovia/fenestration/ EmailBH=Ann,ann@example.com," & MySettings.Default.PC_ID, Stand.Posts(1).Single())
         Assert.Equal("Request refused: this server grants no licences.", Ui.Messages.Last())
@@ -126,7 +142,8 @@ Public Class LicenceTests
     Sub CheckPCID_GivesTheVolumeSerialAsHexPairs()
         CheckPCID()
         Dim first = MySettings.Default.PC_ID
-        Assert.Matches("^[0-9A-F]{1,2}(-[0-9A-F]{2}){0,3}$", first)
+        ' At most eight hex digits: a first group of two or three, then pairs.
+        Assert.Matches("^(?!.{12})[0-9A-F]{2,3}(-[0-9A-F]{2}){0,3}$", first)
         CheckPCID()
         Assert.Equal(first, MySettings.Default.PC_ID)
         Assert.NotEqual("FF-FF-FF-FF", first)

@@ -13,6 +13,7 @@ Public Class Stand
     Friend Shared ReadOnly Palettes As String = Path.Combine(Folder, "CAD", "ToolPalette")
     Private Shared ReadOnly printed As New List(Of String)
     Private ReadOnly server As Process
+    Private Shared address As String
 
     Public Sub New()
         Dim probe As New TcpListener(IPAddress.Loopback, 0)
@@ -28,10 +29,10 @@ Public Class Stand
                                               End Sub
         server.BeginOutputReadLine()
         Posts(1)
-        MySettings.Default("LicenseServer") = "http://127.0.0.1:" & port & "/"
+        address = "http://127.0.0.1:" & port & "/"
         ' The address GetLicenseInPost and DeleteEntry choose for the program's own name
         ' (FenestrationEd2); under the test host the executable has another name.
-        GetType(Module1).GetField("POSTpath", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, MySettings.Default.LicenseServer & "branovia/fenestration/")
+        GetType(Module1).GetField("POSTpath", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, address & "branovia/fenestration/")
         CadHost("AutoCAD")
         ' Deactivation deletes netDxf.dll and Form2_Activated writes it back; a run that stopped
         ' between the two leaves it missing.
@@ -79,6 +80,7 @@ Public Class Stand
             CType(GetType(Module1).GetField(name, BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), List(Of String)).Clear()
         Next
         With MySettings.Default
+            .Item("LicenseServer") = address
             .s = "0" : .p = "" : .l = "" : .Location = "" : .ForceClose = "false"
         End With
         SyncLock printed
