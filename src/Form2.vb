@@ -719,6 +719,7 @@ Public Class Form2
 
         Form1.Show()
         Form1.TopMost = True
+        Form1.Activate()
     End Sub
 
     Private Sub Label9_DoubleClick(sender As Object, e As EventArgs) Handles Label9.DoubleClick
@@ -727,6 +728,7 @@ Public Class Form2
 
         Form1.Show()
         Form1.TopMost = True
+        Form1.Activate()
     End Sub
 
     Private Sub Label10_MouseHover(sender As Object, e As EventArgs) Handles Label10.MouseHover

@@ -1282,6 +1282,7 @@ Module Module1
             Else
                 Clipboard.Clear()
             End If
+            CheckPCID()
             Dim addressLinkTo As String = "https://mail.google.com/mail/u/0/?fs=1&to=licensing@support.example&su=" & dateString & "_License%20Request&body=Hello%20BRANOVIA%20Team%0A%0AMy%20Product%20ID%20is:%20%20" & PCID & "%0A%0AI%20would%20like%20to%20request%20a%20serial%20number%20for%20the%20Fenestration%20Generator.&tf=cm"
             ' On .NET Framework, Process.Start with a URL goes through the shell, so the default
             ' browser opens it.

@@ -1,5 +1,3 @@
-Imports System.ComponentModel
-
 ''' <summary>Jobs 1 to 5, 12 and 13: the licence window and what it starts.</summary>
 <Collection("program")>
 Public Class LicenceTests
@@ -93,23 +91,48 @@ Public Class LicenceTests
         Assert.Equal("Request refused: this server grants no licences.", Ui.Messages.Last())
     End Sub
 
+    ''' <summary>
+    ''' Points BROWSER, which xdg-open reads when no desktop is detected, at a script that logs each
+    ''' address it is handed, and returns the log.
+    ''' </summary>
+    Private Shared Function BrowserLog() As String
+        Dim log = Path.Combine(Stand.Folder, "browser.log")
+        Dim script = Path.Combine(Stand.Folder, "browser.sh")
+        File.Delete(log)
+        File.WriteAllText(script, "#!/bin/sh" & vbLf & "echo ""$1"" >> '" & log & "'" & vbLf)
+        Process.Start("chmod", "+x " & script).WaitForExit()
+        Environment.SetEnvironmentVariable("BROWSER", script)
+        Return log
+    End Function
+
+    ''' <summary>The addresses logged, after waiting a little for the expected count.</summary>
+    Private Shared Function Handed(log As String, expected As Integer) As String()
+        For i = 1 To 100
+            If File.Exists(log) AndAlso File.ReadAllLines(log).Length >= expected Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Return If(File.Exists(log), File.ReadAllLines(log), {})
+    End Function
+
+    Private Shared ReadOnly Subject As String = "&su=" & Date.Now.ToString("yyyyMMdd", Globalization.CultureInfo.InvariantCulture) & "_License%20Request&"
+
     <Fact>
-    Sub RequestSerialNumber_PutsOrderNumberOnClipboardOrClearsIt()
+    Sub RequestSerialNumber_PutsOrderNumberOnClipboardOrClearsItAndHandsOnTheAddress()
+        Dim log = BrowserLog()
+        GetType(Module1).GetField("PCID", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, Nothing)
         For Each orderNo In {"ORD-9", ""}
             Ui.Answer("Yes")
             Ui.Run(Sub()
                        Forms.Form1.Show()
                        Clipboard.SetText("before")
                        Forms.Form1.TextBox4.Text = orderNo
-                       Try
-                           Forms.Form1.Button3.PerformClick()
-                       Catch ex As Win32Exception
-                           ' Mono can't hand an address to the desktop here; the hand-off was reached.
-                       End Try
+                       Forms.Form1.Button3.PerformClick()
                        Assert.Equal(orderNo, Clipboard.GetText())
                    End Sub)
         Next
         Assert.Equal("Would you like to request a serial number?", Ui.Messages.Last())
+        CheckPCID()
+        Assert.All(Handed(log, 2), Sub(a) Assert.Contains(Subject & "body=Hello%20BRANOVIA%20Team%0A%0AMy%20Product%20ID%20is:%20%20" & MySettings.Default.PC_ID & "%0A", a))
     End Sub
 
     <Fact>
@@ -165,14 +188,13 @@ Public Class LicenceTests
     Sub RequestActivation_AsksThenHandsOnAndGivesForm2Back()
         Dim form = Stand.ShowForm2("'W1','1500','900','HINGED','715','175', 180,'5.93','0.57'", "45,'250'")
         Ui.Answer("Yes")
+        Dim log = BrowserLog()
+        CheckPCID()
         Ui.Run(Sub()
-                   Try
-                       Stand.Raise(form.Label10, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
-                   Catch ex As TargetInvocationException When TypeOf ex.InnerException Is Win32Exception
-                       ' Mono can't hand an address to the desktop here; the hand-off was reached.
-                   End Try
+                   Stand.Raise(form.Label10, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
                    Assert.True(form.Enabled)
                End Sub)
         Assert.Equal("Request Activation?", Ui.Messages.Last())
+        Assert.Contains(Subject & "body=Hello%20XA2%20Team%0A%0AMy%20Product%20ID%20is:%20%20" & MySettings.Default.PC_ID & "%0A", Handed(log, 1).Single())
     End Sub
 End Class
