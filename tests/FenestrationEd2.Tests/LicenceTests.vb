@@ -132,7 +132,9 @@ Public Class LicenceTests
         Next
         Assert.Equal("Would you like to request a serial number?", Ui.Messages.Last())
         CheckPCID()
-        Assert.All(Handed(log, 2), Sub(a) Assert.Contains(Subject & "body=Hello%20BRANOVIA%20Team%0A%0AMy%20Product%20ID%20is:%20%20" & MySettings.Default.PC_ID & "%0A", a))
+        Dim addresses = Handed(log, 2)
+        Assert.Equal(2, addresses.Length)
+        Assert.All(addresses, Sub(a) Assert.Contains(Subject & "body=Hello%20BRANOVIA%20Team%0A%0AMy%20Product%20ID%20is:%20%20" & MySettings.Default.PC_ID & "%0A", a))
     End Sub
 
     <Fact>
