@@ -125,8 +125,8 @@ Public Class Form2
                 ' In Visual Basic, a string compared with Nothing by = is also true when it is
                 ' empty, so an empty saved location selects the first city too. With no cities
                 ' loaded, selecting index 0 throws and goes to the catch below. Otherwise the
-                ' first item containing the saved text is selected. If none contains it, nothing
-                ' is selected and the grid keeps the RunCalc result. Setting SelectedIndex raises
+                ' first item containing the saved text is selected. If none contains it, the first
+                ' city is selected as for an empty one. Setting SelectedIndex raises
                 ' SelectedIndexChanged, which rebuilds the grid.
                 If My.Settings.Location = Nothing Then
                     ComboBox1.SelectedIndex = 0
@@ -138,6 +138,7 @@ Public Class Form2
                             Exit For
                         End If
                     Next
+                    If ComboBox1.SelectedIndex = -1 Then ComboBox1.SelectedIndex = 0
                 End If
 
                 ' ForceClose is reset before throwing so the forced fallback happens once; the
@@ -871,7 +872,9 @@ Public Class Form2
             fs.Close()
             ms.Close()
         End If
-        If Not File.Exists(My.Application.Info.DirectoryPath & "\XA - Fenestrations.dwg") Then
+        ' The drawing goes into the plug-in's library, when that folder is there, only while it is
+        ' missing from it; as above, the check's forward slashes name the same file.
+        If Directory.Exists("C:\SANS-XA\Library") AndAlso Not File.Exists("C:/SANS-XA/Library/XA - Fenestrations.dwg") Then
             Dim b As Byte() = My.Resources.XAFenestrations
             Dim ms As New MemoryStream(b)
             Dim fs As New FileStream("C:\SANS-XA\Library\XA - Fenestrations.dwg", FileMode.OpenOrCreate)
@@ -883,13 +886,15 @@ Public Class Form2
 
         ' Each registry read supplies the name of the next subkey: the current product, its
         ' current version, the release under it, then the default profile name, whose General key
-        ' holds ToolPalettePath. All of them must be present for the palette file to be written.
+        ' holds ToolPalettePath. All of them must be present for the palette file to be written;
+        ' one missing leaves ToolPalettePath Nothing, and nothing is written.
         Dim sKey As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\", "CurProd", Nothing)
         Dim sKey2 As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\" + sKey, "CurVer", Nothing)
         Dim sKey3 As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\" + sKey + "\" + sKey2, "CurVer", Nothing)
         Dim sKey4 As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\" + sKey + "\" + sKey2 + "\" + sKey3, "RoamableRootFolder", Nothing)
         Dim sKey5 As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\" + sKey + "\" + sKey2 + "\" + sKey3 + "\Profiles", "", Nothing)
         Dim sKey6 As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\" + sKey + "\" + sKey2 + "\" + sKey3 + "\Profiles\" + sKey5 + "\General", "ToolPalettePath", Nothing)
+        If sKey6 Is Nothing Then Exit Sub
         ' A product key containing LT, in any letter case, gets the LT palette file; any other
         ' product key gets the full one.
         Dim palette6 As String = sKey6

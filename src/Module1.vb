@@ -119,7 +119,7 @@ Module Module1
         ListCreateLatitude.Add("Dewetsdorp;Free State ;26.664;29.582;2;No")
         ListCreateLatitude.Add("Dimabaza;Eastern Cape ;27.223;32.837;4;No")
         ListCreateLatitude.Add("Donnybrook;KwaZulu-Natal ;29.879;29.928;2;No")
-        ListCreateLatitude.Add("Dordrecht;Eastern Cape ;27.047;313.377;6;No")
+        ListCreateLatitude.Add("Dordrecht;Eastern Cape ;27.047;31.377;6;No")
         ListCreateLatitude.Add("Doringbos;Western Cape ;19.22;31.971;5;No")
         ListCreateLatitude.Add("Douglas;Northern Cape ;23.773;29.052;1;No")
         ListCreateLatitude.Add("Duiwelskloof;Limpopo ;30.144;23.695;5;No")
@@ -1360,8 +1360,8 @@ Module Module1
     ''' <summary>
     ''' Finds the CAD tool-palette folder by walking the current-user registry: product, release,
     ''' sub-release, default profile name, then that profile's ToolPalettePath. Each key name comes
-    ''' from the previous value, so one missing value makes the rest Nothing. A missing product
-    ''' value makes IndexOf below throw.
+    ''' from the previous value, so one missing value makes the rest Nothing, and then nothing is
+    ''' installed.
     ''' </summary>
     Sub InstallPalettes()
         readValue1 = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\", "CurProd", Nothing)
@@ -1370,6 +1370,7 @@ Module Module1
         readValue4 = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\" & readValue1 & "\" & readValue2 & "\" & readValue3, "RoamableRootFolder", Nothing)
         readValue5 = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\" & readValue1 & "\" & readValue2 & "\" & readValue3 & "\Profiles", "", Nothing)
         readValue6 = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\" & readValue1 & "\" & readValue2 & "\" & readValue3 & "\Profiles\" & readValue5 & "\General", "ToolPalettePath", Nothing)
+        If readValue6 Is Nothing Then Exit Sub
         Dim s As String
         s = readValue6
         ' A product name containing "LT", in any case, gets the LT palette resource; any other
@@ -1518,9 +1519,9 @@ Module Module1
                 Exit Sub
             End Try
         Else
-            ' This is the fallback when Fene.txt produced no lines; the nine values fill columns 0
-            ' to 8 in the order given.
-            Form2.DataGridView1.Rows.Add("W1/1", "HINGED W/D: 6.38mm Clear  (Single)", "1500.00", "900.00", "715.00", "175.00", "180", "5.93", "0.57")
+            ' This is the fallback when Fene.txt produced no lines: the default line's values, in
+            ' the columns a loaded line fills.
+            Form2.DataGridView1.Rows.Add("W1/1", "HINGED W/D: 6.38mm Clear  (Single)", "1500.00", "900.00", "", "715.00", "175.00", "180", "", "", "", "5.93", "", "0.57")
         End If
 
         Dim Items1 As String = 0

@@ -35,6 +35,15 @@ Public Class CalculationTests
     End Sub
 
     <Fact>
+    Sub Calculate_EmptyScheduleGivesTheRowOfTheDefaultLine()
+        Dim expected As String() = Nothing
+        Dim form = Stand.ShowForm2("'W1/1','1500.00','900.00','HINGED W/D: 6.38mm Clear  (Single)','715.00','175.00', 180,'5.93','0.57'", Orient)
+        Ui.Run(Sub() expected = Rows(form))
+        form = Stand.ShowForm2("", Orient)
+        Ui.Run(Sub() Assert.Equal(expected, Rows(form)))
+    End Sub
+
+    <Fact>
     Sub Calculate_TakesShadingLimitOnlyWhenNoWindowFailsAndAnySolutionUpTo20Percent()
         Dim form = Stand.ShowForm2(Fene.Replace("'200.00','100.00', 0", "'400.00','100.00', 0"), Orient)
         Ui.Run(Sub() Assert.Equal("W1 1.35 N 0.54 580.5 4.40 0.53 !10 !11 !12 !13", Rows(form)(0)))
@@ -123,6 +132,9 @@ Public Class CalculationTests
                        End Sub)
                 Assert.EndsWith(If(product.EndsWith("LT"), " - Fenestrations_LT.atc", " - Fenestrations.atc"), Directory.GetFiles(Stand.Palettes).Single())
             Next
+            ' No CAD program's values in the registry: nothing to install into, and no failure.
+            Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("SOFTWARE\Autodesk")
+            Ui.Run(Sub() Forms.Form5.Button1.PerformClick())
         Finally
             Stand.CadHost("AutoCAD")
         End Try
@@ -139,6 +151,17 @@ Public Class CalculationTests
         Assert.All(files, Sub(f) Assert.True(File.Exists(f), f))
         Assert.Equal("45,'250'", File.ReadAllText(files(1)).Trim())
         Assert.Equal("netDxf", AssemblyName.GetAssemblyName(files(4)).Name)
+        ' No CAD program's values in the registry: the palette is skipped, and no failure.
+        Try
+            Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("SOFTWARE\Autodesk")
+            Ui.Run(Sub() Stand.Raise(form, "OnActivated", EventArgs.Empty))
+        Finally
+            Stand.CadHost("AutoCAD")
+        End Try
+        ' The drawing already in the library is left alone, even while the CAD program holds it open.
+        Using drawing = File.Open(files(5), FileMode.Open, FileAccess.Read, FileShare.None)
+            Ui.Run(Sub() Stand.Raise(form, "OnActivated", EventArgs.Empty))
+        End Using
     End Sub
 
     <Fact>
@@ -154,6 +177,10 @@ Public Class CalculationTests
         Assert.Equal("Durban", MySettings.Default.Location)
         form = Stand.ShowForm2(Fene, Orient, "Durban")
         Ui.Run(Sub() Assert.Equal({"Durban", "29.847"}, {form.ComboBox1.SelectedItem, form.TextBox1.Text}))
+        ' A saved town that is no longer listed selects the first, as an empty one does.
+        form = Stand.ShowForm2(Fene, Orient, "Atlantis")
+        Ui.Run(Sub() Assert.Equal({"Aberdeen", "32.476"}, {form.ComboBox1.SelectedItem, form.TextBox1.Text}))
+        Assert.EndsWith("Exported Successfully.", Ui.Messages.Single())
     End Sub
 
     <Fact>
