@@ -1,6 +1,6 @@
 Imports System.Globalization
 
-''' <summary>Jobs 6 to 11, 14 and 15: the calculation window, begun behind the licence check.</summary>
+''' <summary>The calculation window, begun behind the licence check.</summary>
 <Collection("program")>
 Public Class CalculationTests
 

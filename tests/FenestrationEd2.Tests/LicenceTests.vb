@@ -1,4 +1,4 @@
-''' <summary>Jobs 1 to 5, 12 and 13: the licence window and what it starts.</summary>
+''' <summary>The licence window and what it starts.</summary>
 <Collection("program")>
 Public Class LicenceTests
 
