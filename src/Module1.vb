@@ -7,17 +7,13 @@ Imports System.Text.RegularExpressions
 
 Module Module1
     ''' <summary>
-    ''' This is read once, when the module is first used. ChangeColor uses this copy, while RunCalc
-    ''' and ChangeRunCalc read the culture again into a local variable of the same name.
+    ''' This is read once, when the module is first used. ChangeColor uses this copy, while
+    ''' ChangeRunCalc reads the culture again into a local variable of the same name.
     ''' </summary>
     Private decimalSeparator As String = System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
-    Private today As Date
-    Private answer As Date
-    Private fullanswer As String
     Private PCID As String
     Private POSTpath As String
     Private readValue1, readValue2, readValue3, readValue4, readValue5, readValue6, readValue7 As String
-    Private checkfilecounter As Integer = 0
     ''' <summary>
     ''' Held as text and compared with 1 in ChangeRunCalc, so that Form2 is resized only on the
     ''' first run.
@@ -497,15 +493,10 @@ Module Module1
         Form2.DataGridView1.DefaultCellStyle.SelectionForeColor = Color.Black
         Form4.DataGridView1.DefaultCellStyle.SelectionBackColor = Color.White
         Form4.DataGridView1.DefaultCellStyle.SelectionForeColor = Color.Black
-        Dim decimalSeparator As String = System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
-        Dim Items As String = ""
-        Dim strArr() As String
-        Dim lineText As String = 0
-        Dim replaceText As String = ""
-        Dim sum As String = Nothing
+        Dim lineText As String
+        Dim replaceText As String
         Dim TotalArea1, TotalArea2 As String
         If File.Exists(My.Application.Info.DirectoryPath & "\Fene.txt") = True Then
-            Dim originalValue As Integer = 0
             ' The file is read as ASCII, so any byte above 127 becomes '?'.
             Dim sr As New StreamReader(My.Application.Info.DirectoryPath & "\Fene.txt", System.Text.Encoding.ASCII)
             Try
@@ -540,9 +531,8 @@ Module Module1
             End Using
         End If
 
-        Dim lineText1 As String = 0
-        Dim replaceText1 As String = 0
-        Dim sum1 As String = 0
+        Dim lineText1 As String
+        Dim replaceText1 As String
         If File.Exists(My.Application.Info.DirectoryPath & "\Orient.txt") = True Then
             Dim sr As New StreamReader(My.Application.Info.DirectoryPath & "\Orient.txt", System.Text.Encoding.ASCII)
             Try
@@ -1492,8 +1482,6 @@ Module Module1
         Dim decimalSeparator As String = System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
         Dim Items As String = ""
         Dim strArr() As String
-        Dim lineText As String = 0
-        Dim replaceText As String = ""
         Dim sum As String = Nothing
         If ListChangeRunCalcFene.Count <> 0 Then
             Try
@@ -1524,11 +1512,8 @@ Module Module1
             Form2.DataGridView1.Rows.Add("W1/1", "HINGED W/D: 6.38mm Clear  (Single)", "1500.00", "900.00", "", "715.00", "175.00", "180", "", "", "", "5.93", "", "0.57")
         End If
 
-        Dim Items1 As String = 0
+        Dim Items1 As String
         Dim strArr1() As String
-        Dim lineText1 As String = 0
-        Dim replaceText1 As String = 0
-        Dim sum1 As String = 0
         If ListChangeRunCalcOrient.Count <> 0 Then
             Try
                 Try
@@ -1728,7 +1713,6 @@ Module Module1
         Form2.TextBox5.Text = CDec(Form2.TextBox5.Text).ToString("N2")
         Orientation()
         ChangeColor()
-        checkfilecounter = checkfilecounter + 1
     End Sub
 
 End Module
