@@ -432,12 +432,11 @@ Module Module1
     Sub AddLatitude()
         Form3.DataGridView1.DefaultCellStyle.SelectionBackColor = Color.White
         Form3.DataGridView1.DefaultCellStyle.SelectionForeColor = Color.Black
-        Dim s As String = "Latitude"
-        Dim Items As String = ""
+        Dim Items As String
         Dim strArr() As String
-        Form3.Text = s
+        Form3.Text = "Latitude"
         For i As Integer = 0 To ListCreateLatitude.Count - 1
-            Items = ListCreateLatitude(i).ToString
+            Items = ListCreateLatitude(i)
             strArr = Split(Items, ";")
             Form3.DataGridView1.Rows.Add(strArr)
         Next i
@@ -472,12 +471,11 @@ Module Module1
     Sub AddOrientation()
         Form4.DataGridView1.DefaultCellStyle.SelectionBackColor = Color.White
         Form4.DataGridView1.DefaultCellStyle.SelectionForeColor = Color.Black
-        Dim s As String = "Orientation"
-        Dim Items As String = ""
+        Dim Items As String
         Dim strArr() As String
-        Form4.Text = s
+        Form4.Text = "Orientation"
         For i As Integer = 0 To ListCreateOrientation.Count - 1
-            Items = ListCreateOrientation(i).ToString
+            Items = ListCreateOrientation(i)
             strArr = Split(Items, ";")
             Form4.DataGridView1.Rows.Add(strArr)
         Next i
@@ -495,7 +493,6 @@ Module Module1
         Form4.DataGridView1.DefaultCellStyle.SelectionForeColor = Color.Black
         Dim lineText As String
         Dim replaceText As String
-        Dim TotalArea1, TotalArea2 As String
         If File.Exists(My.Application.Info.DirectoryPath & "\Fene.txt") = True Then
             ' The file is read as ASCII, so any byte above 127 becomes '?'.
             Dim sr As New StreamReader(My.Application.Info.DirectoryPath & "\Fene.txt", System.Text.Encoding.ASCII)
@@ -506,8 +503,7 @@ Module Module1
                         ' Single quotes wrap each field in the file; removing them leaves a plain
                         ' comma list for ChangeRunCalc to split.
                         replaceText = lineText.Replace("'", "")
-                        TotalArea2 = replaceText.Replace("'", "")
-                        ListChangeRunCalcFene.Add(TotalArea2)
+                        ListChangeRunCalcFene.Add(replaceText)
                     Catch ex As Exception
                         ' Closing the reader here makes the next Peek throw
                         ' ObjectDisposedException, which lands in the outer Catch. One bad read
@@ -540,8 +536,7 @@ Module Module1
                     Try
                         lineText1 = sr.ReadLine()
                         replaceText1 = lineText1.Replace("'", "")
-                        TotalArea1 = replaceText1.Replace("'", "")
-                        ListChangeRunCalcOrient.Add(TotalArea1)
+                        ListChangeRunCalcOrient.Add(replaceText1)
                     Catch ex As Exception
                         sr.Close()
                     End Try
@@ -1522,7 +1517,7 @@ Module Module1
                     ' TextBox6 = 45 and TextBox3 = 250.00. A line without a comma throws and stops
                     ' the loop.
                     For i As Integer = 0 To ListChangeRunCalcOrient.Count - 1
-                        Items1 = ListChangeRunCalcOrient(i).ToString
+                        Items1 = ListChangeRunCalcOrient(i)
                         strArr1 = Split(Items1, ",")
                         Form2.TextBox6.Text = strArr1(0)
                         ' Val always reads '.' as the decimal point and stops at the first other
