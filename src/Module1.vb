@@ -15,10 +15,9 @@ Module Module1
     Private POSTpath As String
     Private readValue1, readValue2, readValue3, readValue4, readValue5, readValue6, readValue7 As String
     ''' <summary>
-    ''' Held as text and compared with 1 in ChangeRunCalc, so that Form2 is resized only on the
-    ''' first run.
+    ''' Set to 1 in ChangeRunCalc, so that Form2 is resized only on the first run.
     ''' </summary>
-    Private FirstRun As String = 0
+    Private FirstRun As Integer = 0
     Private ListCreateLatitude As New List(Of String)
     Private ListCreateOrientation As New List(Of String)
     Private ListChangeRunCalcFene As New List(Of String)
@@ -558,32 +557,31 @@ Module Module1
     End Sub
 
     Sub Orientation()
-        ' Despite its name, lat is the TextBox5 figure that ChangeRunCalc sets to the area
-        ' percentage. For example, 27 falls in the <=30 band (row 2), which gives 4.40 from column
-        ' 1.
-        Dim lat As Decimal = CDec(Form2.TextBox5.Text)
+        ' glazingPercent is the TextBox5 figure that ChangeRunCalc sets to the area percentage. For
+        ' example, 27 falls in the <=30 band (row 2), which gives 4.40 from column 1.
+        Dim glazingPercent As Decimal = CDec(Form2.TextBox5.Text)
         ' These thresholds must match the order of the rows that CreateOrientation builds and
         ' AddOrientation loads into Form4's grid. Rows(0) to Rows(9) are fixed indexes and throw
         ' if that grid has fewer than ten rows.
-        If (lat <= 20) Then
+        If (glazingPercent <= 20) Then
             Form2.TextBox7.Text = Form4.DataGridView1.Rows(0).Cells(1).Value
-        ElseIf (lat <= 25) Then
+        ElseIf (glazingPercent <= 25) Then
             Form2.TextBox7.Text = Form4.DataGridView1.Rows(1).Cells(1).Value
-        ElseIf (lat <= 30) Then
+        ElseIf (glazingPercent <= 30) Then
             Form2.TextBox7.Text = Form4.DataGridView1.Rows(2).Cells(1).Value
-        ElseIf (lat <= 35) Then
+        ElseIf (glazingPercent <= 35) Then
             Form2.TextBox7.Text = Form4.DataGridView1.Rows(3).Cells(1).Value
-        ElseIf (lat <= 40) Then
+        ElseIf (glazingPercent <= 40) Then
             Form2.TextBox7.Text = Form4.DataGridView1.Rows(4).Cells(1).Value
-        ElseIf (lat <= 45) Then
+        ElseIf (glazingPercent <= 45) Then
             Form2.TextBox7.Text = Form4.DataGridView1.Rows(5).Cells(1).Value
-        ElseIf (lat <= 50) Then
+        ElseIf (glazingPercent <= 50) Then
             Form2.TextBox7.Text = Form4.DataGridView1.Rows(6).Cells(1).Value
-        ElseIf (lat <= 55) Then
+        ElseIf (glazingPercent <= 55) Then
             Form2.TextBox7.Text = Form4.DataGridView1.Rows(7).Cells(1).Value
-        ElseIf (lat <= 60) Then
+        ElseIf (glazingPercent <= 60) Then
             Form2.TextBox7.Text = Form4.DataGridView1.Rows(8).Cells(1).Value
-        ElseIf (lat > 60) Then
+        ElseIf (glazingPercent > 60) Then
             Form2.TextBox7.Text = Form4.DataGridView1.Rows(9).Cells(1).Value
         End If
 
@@ -591,7 +589,7 @@ Module Module1
         ' NoShading. Shading and NoShading each rewrite cell 12 for all rows, so the last call
         ' wins. The result is column 3 for every non-south row if any one row fails, and column 2
         ' only when none fail.
-        Dim shadingFlag As String = 0
+        Dim shadingFlag As Boolean = False
         For i As Integer = 0 To Form2.DataGridView1.RowCount - 1
             Dim ord As String = Form2.DataGridView1.Rows(i).Cells(7).Value
             ' Both branches below write the same value into cell 10; only cell 12 depends on
@@ -615,7 +613,7 @@ Module Module1
             Else
                 Dim Shad_Height As String = Form2.DataGridView1.Rows(i).Cells(5).Value
                 Dim max As String = Form2.DataGridView1.Rows(i).Cells(9).Value
-                If shadingFlag = 1 Then
+                If shadingFlag Then
                     NoShading()
                 Else
                     ' Val returns 0 for an empty or non-numeric cell, so a blank Shad_Height falls
@@ -623,7 +621,7 @@ Module Module1
                     If Val(Shad_Height) >= Val(max) Then
                         Shading()
                     Else
-                        shadingFlag = 1
+                        shadingFlag = True
                         NoShading()
                     End If
                 End If
@@ -636,26 +634,26 @@ Module Module1
     ''' row, overwriting whatever earlier calls set.
     ''' </summary>
     Sub Shading()
-        Dim lat As Decimal = CDec(Form2.TextBox5.Text)
-        If (lat <= 20) Then
+        Dim glazingPercent As Decimal = CDec(Form2.TextBox5.Text)
+        If (glazingPercent <= 20) Then
             Form2.TextBox8.Text = Form4.DataGridView1.Rows(0).Cells(2).Value
-        ElseIf (lat <= 25) Then
+        ElseIf (glazingPercent <= 25) Then
             Form2.TextBox8.Text = Form4.DataGridView1.Rows(1).Cells(2).Value
-        ElseIf (lat <= 30) Then
+        ElseIf (glazingPercent <= 30) Then
             Form2.TextBox8.Text = Form4.DataGridView1.Rows(2).Cells(2).Value
-        ElseIf (lat <= 35) Then
+        ElseIf (glazingPercent <= 35) Then
             Form2.TextBox8.Text = Form4.DataGridView1.Rows(3).Cells(2).Value
-        ElseIf (lat <= 40) Then
+        ElseIf (glazingPercent <= 40) Then
             Form2.TextBox8.Text = Form4.DataGridView1.Rows(4).Cells(2).Value
-        ElseIf (lat <= 45) Then
+        ElseIf (glazingPercent <= 45) Then
             Form2.TextBox8.Text = Form4.DataGridView1.Rows(5).Cells(2).Value
-        ElseIf (lat <= 50) Then
+        ElseIf (glazingPercent <= 50) Then
             Form2.TextBox8.Text = Form4.DataGridView1.Rows(6).Cells(2).Value
-        ElseIf (lat <= 55) Then
+        ElseIf (glazingPercent <= 55) Then
             Form2.TextBox8.Text = Form4.DataGridView1.Rows(7).Cells(2).Value
-        ElseIf (lat <= 60) Then
+        ElseIf (glazingPercent <= 60) Then
             Form2.TextBox8.Text = Form4.DataGridView1.Rows(8).Cells(2).Value
-        ElseIf (lat > 60) Then
+        ElseIf (glazingPercent > 60) Then
             Form2.TextBox8.Text = Form4.DataGridView1.Rows(9).Cells(2).Value
         End If
 
@@ -673,26 +671,26 @@ Module Module1
     ''' Works like Shading but takes column 3.
     ''' </summary>
     Sub NoShading()
-        Dim lat As Decimal = CDec(Form2.TextBox5.Text)
-        If (lat <= 20) Then
+        Dim glazingPercent As Decimal = CDec(Form2.TextBox5.Text)
+        If (glazingPercent <= 20) Then
             Form2.TextBox8.Text = Form4.DataGridView1.Rows(0).Cells(3).Value
-        ElseIf (lat <= 25) Then
+        ElseIf (glazingPercent <= 25) Then
             Form2.TextBox8.Text = Form4.DataGridView1.Rows(1).Cells(3).Value
-        ElseIf (lat <= 30) Then
+        ElseIf (glazingPercent <= 30) Then
             Form2.TextBox8.Text = Form4.DataGridView1.Rows(2).Cells(3).Value
-        ElseIf (lat <= 35) Then
+        ElseIf (glazingPercent <= 35) Then
             Form2.TextBox8.Text = Form4.DataGridView1.Rows(3).Cells(3).Value
-        ElseIf (lat <= 40) Then
+        ElseIf (glazingPercent <= 40) Then
             Form2.TextBox8.Text = Form4.DataGridView1.Rows(4).Cells(3).Value
-        ElseIf (lat <= 45) Then
+        ElseIf (glazingPercent <= 45) Then
             Form2.TextBox8.Text = Form4.DataGridView1.Rows(5).Cells(3).Value
-        ElseIf (lat <= 50) Then
+        ElseIf (glazingPercent <= 50) Then
             Form2.TextBox8.Text = Form4.DataGridView1.Rows(6).Cells(3).Value
-        ElseIf (lat <= 55) Then
+        ElseIf (glazingPercent <= 55) Then
             Form2.TextBox8.Text = Form4.DataGridView1.Rows(7).Cells(3).Value
-        ElseIf (lat <= 60) Then
+        ElseIf (glazingPercent <= 60) Then
             Form2.TextBox8.Text = Form4.DataGridView1.Rows(8).Cells(3).Value
-        ElseIf (lat > 60) Then
+        ElseIf (glazingPercent > 60) Then
             Form2.TextBox8.Text = Form4.DataGridView1.Rows(9).Cells(3).Value
         End If
 
@@ -1606,8 +1604,7 @@ Module Module1
             End Using
         End If
         ' This runs once per session: the form grows 20 pixels per grid row, so five rows add 100
-        ' pixels. FirstRun is a String compared with a number, and VB converts it for the
-        ' comparison.
+        ' pixels.
         If FirstRun = 1 Then
         Else
             For w As Integer = 0 To Form2.DataGridView1.RowCount - 1
@@ -1703,7 +1700,7 @@ Module Module1
         Form2.TextBox4.Text = CDec(sum).ToString("N2")
         ' TextBox5 becomes the total window area as a percentage of the TextBox3 value. For
         ' example, 1.35 m² against 250 gives 0.54, and against 5 gives 27. Orientation later reads
-        ' this same box as its "lat" input, so its band lookup runs on this percentage.
+        ' this same box as glazingPercent, so its band lookup runs on this percentage.
         Form2.TextBox5.Text = sum / Convert.ToDecimal(Form2.TextBox3.Text) * 100
         Form2.TextBox5.Text = CDec(Form2.TextBox5.Text).ToString("N2")
         Orientation()
