@@ -65,19 +65,19 @@ Public Class Form2
 
                     End Using
                 End If
-                Dim efile As String()
+                Dim orientLines As String()
                 If File.Exists(My.Application.Info.DirectoryPath & "\Orient.txt") Then
                     Dim orientStr As String
-                    efile = File.ReadAllLines(My.Application.Info.DirectoryPath & "\Orient.txt")
+                    orientLines = File.ReadAllLines(My.Application.Info.DirectoryPath & "\Orient.txt")
                     ' Only the first line of Orient.txt is kept, trimmed, and written back, so
                     ' extra lines are dropped from the file on every start. The line is a number,
                     ' a comma and a quoted value. An empty file or one without a comma makes
                     ' parts(1) throw, which lands in the Missing data path below.
-                    orientStr = If(efile.Length > 0, efile(0).Trim(), String.Empty)
+                    orientStr = If(orientLines.Length > 0, orientLines(0).Trim(), String.Empty)
                     File.WriteAllText(My.Application.Info.DirectoryPath & "\Orient.txt", orientStr)
 
                     Dim parts() As String = orientStr.Split(","c)
-                    Dim orientation As String = parts(1).Trim("'"c).Trim()
+                    Dim floorArea As String = parts(1).Trim("'"c).Trim()
 
                     Dim intValue As Integer
                     If Integer.TryParse(parts(0).Trim(), intValue) Then
@@ -116,8 +116,8 @@ Public Class Form2
                 ' Form3 row index in ComboBox1_SelectedIndexChanged. The latitude table therefore
                 ' has to be filled first.
                 For i As Integer = 0 To Form3.DataGridView1.RowCount - 1
-                    Dim sdf As String = Form3.DataGridView1.Rows(i).Cells(0).Value
-                    ComboBox1.Items.Add(sdf)
+                    Dim town As String = Form3.DataGridView1.Rows(i).Cells(0).Value
+                    ComboBox1.Items.Add(town)
                 Next
 
                 RunCalc()
