@@ -462,9 +462,9 @@ Public Class Form2
                 End If
             End If
         Next
-        Dim startY As New Vector2(tableOrigin.X + tableWidth, tableOrigin.Y + cellHeight + ((numRows + 1) * cellHeight))
-        Dim textPosition4 As New Vector2(startY.X, tableOrigin.Y)
-        Dim endLine As New Entities.Line(startY, textPosition4)
+        Dim rightTop As New Vector2(tableOrigin.X + tableWidth, tableOrigin.Y + cellHeight + ((numRows + 1) * cellHeight))
+        Dim rightBottom As New Vector2(rightTop.X, tableOrigin.Y)
+        Dim endLine As New Entities.Line(rightTop, rightBottom)
         dxf.Entities.Add(endLine)
 
         ' Iterate through each entity and translate it by the specified vector
@@ -477,7 +477,6 @@ Public Class Form2
         Dim bottomLeft As New Entities.Line(bottomStartLeft, bottomEndLeft)
         dxf.Entities.Add(bottomLeft)
 
-        Dim bottomStart As New Vector2(0, 0)
         Dim tableWidthInt As Integer = CInt(tableWidth)
         Dim bottomEnd As New Vector2(tableWidthInt, 12.6)
 
@@ -568,85 +567,77 @@ Public Class Form2
         Dim ct As New Text(ctText, ctLocation, textHeight)
         ct.Alignment = TextAlignment.MiddleLeft
         dxf.Entities.Add(ct)
-        Dim width = 77
+        Dim latitudeX = 77
         Dim lText As String = "Latitude"
-        Dim lLocation As New Vector2(width + 2, cellHeight * 2 - (cellHeight / 2))
+        Dim lLocation As New Vector2(latitudeX + 2, cellHeight * 2 - (cellHeight / 2))
         Dim l As New Text(lText, lLocation, textHeight)
         l.Alignment = TextAlignment.MiddleLeft
         dxf.Entities.Add(l)
 
-        Dim zoneWidth = 119
+        Dim zoneX = 119
         Dim zText As String = "Zone"
-        Dim zLocation As New Vector2(zoneWidth + 2, cellHeight * 2 - (cellHeight / 2))
+        Dim zLocation As New Vector2(zoneX + 2, cellHeight * 2 - (cellHeight / 2))
         Dim z As New Text(zText, zLocation, textHeight)
         z.Alignment = TextAlignment.MiddleLeft
         dxf.Entities.Add(z)
 
-        Dim width3 = 145
+        Dim floorAreaX = 145
         Dim nText As String = "Nett Floor Area"
-        Dim nLocation As New Vector2(width3 + 2, cellHeight * 2 - (cellHeight / 2))
+        Dim nLocation As New Vector2(floorAreaX + 2, cellHeight * 2 - (cellHeight / 2))
         Dim n As New Text(nText, nLocation, textHeight)
         n.Alignment = TextAlignment.MiddleLeft
         dxf.Entities.Add(n)
 
-        Dim width4 = 177
+        Dim fenestrationAreaX = 177
         Dim fText As String = "Fenestation Area"
-        Dim fLocation As New Vector2(width4 + 2, cellHeight * 2 - (cellHeight / 2))
+        Dim fLocation As New Vector2(fenestrationAreaX + 2, cellHeight * 2 - (cellHeight / 2))
         Dim f As New Text(fText, fLocation, textHeight)
         f.Alignment = TextAlignment.MiddleLeft
         dxf.Entities.Add(f)
 
-        Dim width5 = 229
+        Dim glazingX = 229
         Dim gText As String = "Glazing %"
-        Dim gLocation As New Vector2(width5 + 2, cellHeight * 2 - (cellHeight / 2))
+        Dim gLocation As New Vector2(glazingX + 2, cellHeight * 2 - (cellHeight / 2))
         Dim g As New Text(gText, gLocation, textHeight)
         g.Alignment = TextAlignment.MiddleLeft
         dxf.Entities.Add(g)
 
         ' TEXT VALUES
-        Dim cbValue As String = ComboBox1.Text
-        Dim cblocation As New Vector2(2, cellHeight - (cellHeight / 2))
-        Dim cbol As New Text(cbValue, cblocation, textHeight)
-        cbol.Alignment = TextAlignment.MiddleLeft
-        dxf.Entities.Add(cbol)
+        Dim townValue As String = ComboBox1.Text
+        Dim townLocation As New Vector2(2, cellHeight - (cellHeight / 2))
+        Dim town As New Text(townValue, townLocation, textHeight)
+        town.Alignment = TextAlignment.MiddleLeft
+        dxf.Entities.Add(town)
 
-        ' Each value is matched to its caption by x position, not by variable name. TextBox1 goes
-        ' under Latitude, TextBox2 under Zone, TextBox3 under Nett Floor Area, TextBox4 under the
-        ' fenestration caption and TextBox5 under Glazing %.
-        Dim ctValue As String = TextBox1.Text
-        Dim width7 = 77
-        Dim ctLocation2 As New Vector2(width7 + 2, cellHeight - (cellHeight / 2))
-        Dim ct2 As New Text(ctValue, ctLocation2, textHeight)
-        ct2.Alignment = TextAlignment.MiddleLeft
-        dxf.Entities.Add(ct2)
+        Dim latitudeValue As String = TextBox1.Text
+        Dim latitudeLocation As New Vector2(latitudeX + 2, cellHeight - (cellHeight / 2))
+        Dim latitude As New Text(latitudeValue, latitudeLocation, textHeight)
+        latitude.Alignment = TextAlignment.MiddleLeft
+        dxf.Entities.Add(latitude)
 
-        Dim lValue As String = TextBox2.Text
-        Dim width8 = 119
-        Dim lLocation2 As New Vector2(width8 + 2, cellHeight - (cellHeight / 2))
-        Dim l2 As New Text(lValue, lLocation2, textHeight)
-        l2.Alignment = TextAlignment.MiddleLeft
-        dxf.Entities.Add(l2)
+        Dim zoneValue As String = TextBox2.Text
+        Dim zoneLocation As New Vector2(zoneX + 2, cellHeight - (cellHeight / 2))
+        Dim zone As New Text(zoneValue, zoneLocation, textHeight)
+        zone.Alignment = TextAlignment.MiddleLeft
+        dxf.Entities.Add(zone)
 
-        Dim zValue As String = TextBox3.Text
-        Dim width9 = 145
-        Dim zLocation2 As New Vector2(width9 + 2, cellHeight - (cellHeight / 2))
-        Dim z2 As New Text(zValue, zLocation2, textHeight)
-        z2.Alignment = TextAlignment.MiddleLeft
-        dxf.Entities.Add(z2)
+        Dim floorAreaValue As String = TextBox3.Text
+        Dim floorAreaLocation As New Vector2(floorAreaX + 2, cellHeight - (cellHeight / 2))
+        Dim floorArea As New Text(floorAreaValue, floorAreaLocation, textHeight)
+        floorArea.Alignment = TextAlignment.MiddleLeft
+        dxf.Entities.Add(floorArea)
 
-        Dim nValue As String = TextBox4.Text
-        Dim width10 = 177
-        Dim nLocation2 As New Vector2(width10 + 2, cellHeight - (cellHeight / 2))
-        Dim n2 As New Text(nValue, nLocation2, textHeight)
-        n2.Alignment = TextAlignment.MiddleLeft
-        dxf.Entities.Add(n2)
+        Dim fenestrationAreaValue As String = TextBox4.Text
+        Dim fenestrationAreaLocation As New Vector2(fenestrationAreaX + 2, cellHeight - (cellHeight / 2))
+        Dim fenestrationArea As New Text(fenestrationAreaValue, fenestrationAreaLocation, textHeight)
+        fenestrationArea.Alignment = TextAlignment.MiddleLeft
+        dxf.Entities.Add(fenestrationArea)
 
-        Dim fValue As String = TextBox5.Text
-        Dim width11 = 229
-        Dim fLocation2 As New Vector2(width11 + 2, cellHeight - (cellHeight / 2))
-        Dim f2 As New Text(fValue, fLocation2, textHeight)
-        f2.Alignment = TextAlignment.MiddleLeft
-        dxf.Entities.Add(f2)
+        Dim glazingValue As String = TextBox5.Text
+        Dim glazingLocation As New Vector2(glazingX + 2, cellHeight - (cellHeight / 2))
+        Dim glazing As New Text(glazingValue, glazingLocation, textHeight)
+        glazing.Alignment = TextAlignment.MiddleLeft
+        dxf.Entities.Add(glazing)
         ' LEVEL 2 MERGED BLOCK
         Dim blockName As String = "FenestrationTable"
         Dim Block = New Blocks.Block(blockName)
