@@ -879,35 +879,32 @@ Public Class Form2
         ' current version, the release under it, then the default profile name, whose General key
         ' holds ToolPalettePath. All of them must be present for the palette file to be written;
         ' one missing leaves ToolPalettePath Nothing, and nothing is written.
-        Dim sKey As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\", "CurProd", Nothing)
-        Dim sKey2 As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\" + sKey, "CurVer", Nothing)
-        Dim sKey3 As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\" + sKey + "\" + sKey2, "CurVer", Nothing)
-        Dim sKey4 As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\" + sKey + "\" + sKey2 + "\" + sKey3, "RoamableRootFolder", Nothing)
-        Dim sKey5 As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\" + sKey + "\" + sKey2 + "\" + sKey3 + "\Profiles", "", Nothing)
-        Dim sKey6 As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\" + sKey + "\" + sKey2 + "\" + sKey3 + "\Profiles\" + sKey5 + "\General", "ToolPalettePath", Nothing)
-        If sKey6 Is Nothing Then Exit Sub
+        Dim product As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\", "CurProd", Nothing)
+        Dim version As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\" + product, "CurVer", Nothing)
+        Dim release As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\" + product + "\" + version, "CurVer", Nothing)
+        Dim profile As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\" + product + "\" + version + "\" + release + "\Profiles", "", Nothing)
+        Dim toolPalettePath As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\" + product + "\" + version + "\" + release + "\Profiles\" + profile + "\General", "ToolPalettePath", Nothing)
+        If toolPalettePath Is Nothing Then Exit Sub
         ' A product key containing LT, in any letter case, gets the LT palette file; any other
         ' product key gets the full one.
-        Dim palette6 As String = sKey6
-
-        ' Find the index of "LT" in sKey
-        If sKey.IndexOf("LT", StringComparison.OrdinalIgnoreCase) > -1 Then
+        ' Find the index of "LT" in product
+        If product.IndexOf("LT", StringComparison.OrdinalIgnoreCase) > -1 Then
             ' "LT" was found at the specified index... LT Version
 
-            If Not File.Exists(palette6 + "\XA2 - Fenestrations_LT.atc") Then
+            If Not File.Exists(toolPalettePath + "\XA2 - Fenestrations_LT.atc") Then
                 Dim b As Byte() = My.Resources.LT
                 Dim ms As New MemoryStream(b)
-                Dim fs As New FileStream(palette6 + "\XA2 - Fenestrations_LT.atc", FileMode.OpenOrCreate)
+                Dim fs As New FileStream(toolPalettePath + "\XA2 - Fenestrations_LT.atc", FileMode.OpenOrCreate)
                 ms.WriteTo(fs)
                 fs.Close()
                 ms.Close()
             End If
         Else
-            ' "LT" was not found in sKey... Full Version
-            If Not File.Exists(palette6 + "\XA2 - Fenestrations.atc") Then
+            ' "LT" was not found in product... Full Version
+            If Not File.Exists(toolPalettePath + "\XA2 - Fenestrations.atc") Then
                 Dim b As Byte() = My.Resources.Full
                 Dim ms As New MemoryStream(b)
-                Dim fs As New FileStream(palette6 + "\XA2 - Fenestrations.atc", FileMode.OpenOrCreate)
+                Dim fs As New FileStream(toolPalettePath + "\XA2 - Fenestrations.atc", FileMode.OpenOrCreate)
                 ms.WriteTo(fs)
                 fs.Close()
                 ms.Close()

@@ -1354,32 +1354,31 @@ Module Module1
         readValue5 = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\" & readValue1 & "\" & readValue2 & "\" & readValue3 & "\Profiles", "", Nothing)
         readValue6 = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Autodesk\" & readValue1 & "\" & readValue2 & "\" & readValue3 & "\Profiles\" & readValue5 & "\General", "ToolPalettePath", Nothing)
         If readValue6 Is Nothing Then Exit Sub
-        Dim s As String
-        s = readValue6
+        Dim toolPalettePath As String = readValue6
         ' A product name containing "LT", in any case, gets the LT palette resource; any other
         ' name gets the full one.
         If readValue1.IndexOf("LT", StringComparison.OrdinalIgnoreCase) > -1 Then
             ' The file is written only when absent, so an existing palette file is never replaced
             ' by a newer resource.
-            If Not File.Exists(s & "\BRANOVIA - Fenestrations_LT.atc") Then
+            If Not File.Exists(toolPalettePath & "\BRANOVIA - Fenestrations_LT.atc") Then
                 Dim Mybyte As Byte()
                 Dim Ms As IO.MemoryStream
                 Dim Fs As IO.FileStream
                 Mybyte = My.Resources.LT
                 Ms = New IO.MemoryStream(Mybyte)
-                Fs = New IO.FileStream(s & "\BRANOVIA - Fenestrations_LT.atc", IO.FileMode.OpenOrCreate)
+                Fs = New IO.FileStream(toolPalettePath & "\BRANOVIA - Fenestrations_LT.atc", IO.FileMode.OpenOrCreate)
                 Ms.WriteTo(Fs)
                 Fs.Close()
                 Ms.Close()
             End If
         Else
-            If Not File.Exists(s & "\BRANOVIA - Fenestrations.atc") Then
+            If Not File.Exists(toolPalettePath & "\BRANOVIA - Fenestrations.atc") Then
                 Dim Mybyte As Byte()
                 Dim Ms As IO.MemoryStream
                 Dim Fs As IO.FileStream
                 Mybyte = My.Resources.Full
                 Ms = New IO.MemoryStream(Mybyte)
-                Fs = New IO.FileStream(s & "\BRANOVIA - Fenestrations.atc", IO.FileMode.OpenOrCreate)
+                Fs = New IO.FileStream(toolPalettePath & "\BRANOVIA - Fenestrations.atc", IO.FileMode.OpenOrCreate)
                 Ms.WriteTo(Fs)
                 Fs.Close()
                 Ms.Close()
