@@ -804,8 +804,8 @@ Public Class Form2
 
             End Using
 
-            Dim s = Environment.NewLine
-            Dim lineEnd() As Byte = System.Text.Encoding.UTF8.GetBytes(s)
+            Dim newLine = Environment.NewLine
+            Dim lineEnd() As Byte = System.Text.Encoding.UTF8.GetBytes(newLine)
             Dim bfr(lineEnd.Length - 1) As Byte
             Dim cnt As Integer = 0
             ' This removes the line break that WriteLine left at the end of the file. The first
@@ -816,7 +816,7 @@ Public Class Form2
                     fs.Seek(-1 * (lineEnd.Length + cnt), SeekOrigin.[End])
                     fs.Read(bfr, 0, lineEnd.Length)
                     Dim line As String = System.Text.Encoding.UTF8.GetString(bfr)
-                    If line = s Then
+                    If line = newLine Then
                         fs.SetLength(fs.Length - ((lineEnd.Length * cnt) + 2))
                         Exit Do
                     End If
@@ -833,8 +833,8 @@ Public Class Form2
                 sw.WriteLine("AREAS C199000")
             End Using
 
-            Dim s = Environment.NewLine
-            Dim lineEnd() As Byte = System.Text.Encoding.UTF8.GetBytes(s)
+            Dim newLine = Environment.NewLine
+            Dim lineEnd() As Byte = System.Text.Encoding.UTF8.GetBytes(newLine)
             Dim bfr(lineEnd.Length - 1) As Byte
             Dim cnt As Integer = 0
             ' This is the same trailing line-break trim as for F1.txt.
@@ -843,7 +843,7 @@ Public Class Form2
                     fs.Seek(-1 * (lineEnd.Length + cnt), SeekOrigin.[End])
                     fs.Read(bfr, 0, lineEnd.Length)
                     Dim line As String = System.Text.Encoding.UTF8.GetString(bfr)
-                    If line = s Then
+                    If line = newLine Then
                         fs.SetLength(fs.Length - ((lineEnd.Length * cnt) + 2))
                         Exit Do
                     End If
