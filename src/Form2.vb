@@ -809,15 +809,15 @@ Public Class Form2
             Dim bfr(lineEnd.Length - 1) As Byte
             Dim cnt As Integer = 0
             ' This removes the line break that WriteLine left at the end of the file. The first
-            ' pass reads the last two bytes; as they are always CR LF here, the length shrinks by
-            ' 2 and the loop ends, so the file ends right after the last entry.
+            ' pass reads the last bytes, which are always that line break here, so the length
+            ' shrinks by its length, the loop ends and the file ends right after the last entry.
             Using fs As FileStream = File.Open((My.Application.Info.DirectoryPath & "\F1.txt"), FileMode.Open, FileAccess.ReadWrite)
                 Do While (cnt < fs.Length)
                     fs.Seek(-1 * (lineEnd.Length + cnt), SeekOrigin.[End])
                     fs.Read(bfr, 0, lineEnd.Length)
                     Dim line As String = System.Text.Encoding.UTF8.GetString(bfr)
                     If line = newLine Then
-                        fs.SetLength(fs.Length - ((lineEnd.Length * cnt) + 2))
+                        fs.SetLength(fs.Length - ((lineEnd.Length * cnt) + lineEnd.Length))
                         Exit Do
                     End If
                     cnt += 1
@@ -844,7 +844,7 @@ Public Class Form2
                     fs.Read(bfr, 0, lineEnd.Length)
                     Dim line As String = System.Text.Encoding.UTF8.GetString(bfr)
                     If line = newLine Then
-                        fs.SetLength(fs.Length - ((lineEnd.Length * cnt) + 2))
+                        fs.SetLength(fs.Length - ((lineEnd.Length * cnt) + lineEnd.Length))
                         Exit Do
                     End If
                     cnt += 1

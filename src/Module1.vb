@@ -1561,15 +1561,15 @@ Module Module1
             Dim offset As Integer = 0
 
             ' Every WriteLine ends with Environment.NewLine (CR LF on Windows). The first probe at
-            ' offset 0 therefore finds it, and SetLength removes those two bytes, so the file ends
-            ' without a trailing line break. The constant 2 assumes a two-byte newline.
+            ' offset 0 therefore finds it, and SetLength removes those bytes, so the file ends
+            ' without a trailing line break.
             Using fs = File.Open(My.Application.Info.DirectoryPath & "\F1.txt", FileMode.Open, FileAccess.ReadWrite)
                 While (offset < fs.Length)
                     fs.Seek(-(newLineBytes.Length + offset), SeekOrigin.End)
                     fs.Read(bytesRead, 0, newLineBytes.Length)
                     Dim tailText As String = Encoding.UTF8.GetString(bytesRead)
                     If tailText = newLine Then
-                        fs.SetLength(fs.Length - ((newLineBytes.Length * offset) + 2))
+                        fs.SetLength(fs.Length - ((newLineBytes.Length * offset) + newLineBytes.Length))
                         Exit While
                     End If
                     offset += 1
@@ -1595,7 +1595,7 @@ Module Module1
                     fs.Read(bytesRead, 0, newLineBytes.Length)
                     Dim tailText As String = Encoding.UTF8.GetString(bytesRead)
                     If tailText = newLine Then
-                        fs.SetLength(fs.Length - ((newLineBytes.Length * offset) + 2))
+                        fs.SetLength(fs.Length - ((newLineBytes.Length * offset) + newLineBytes.Length))
                         Exit While
                     End If
                     offset += 1

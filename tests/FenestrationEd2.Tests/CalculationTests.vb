@@ -151,6 +151,16 @@ Public Class CalculationTests
         Assert.All(files, Sub(f) Assert.True(File.Exists(f), f))
         Assert.Equal("45,'250'", File.ReadAllText(files(1)).Trim())
         Assert.Equal("netDxf", AssemblyName.GetAssemblyName(files(4)).Name)
+        ' The attribute lists end at their last entry, whole, with no line break after it; picking
+        ' a town writes them the same way.
+        Dim endsWhole = Sub()
+                            Assert.EndsWith(vbLf & "L7 C199000", File.ReadAllText(files(2)))
+                            Assert.EndsWith(vbLf & "AREAS C199000", File.ReadAllText(files(3)))
+                        End Sub
+        endsWhole()
+        files.GetRange(2, 2).ForEach(AddressOf File.Delete)
+        Ui.Run(Sub() form.ComboBox1.SelectedItem = "Durban")
+        endsWhole()
         ' No CAD program's values in the registry: the palette is skipped, and no failure.
         Try
             Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("SOFTWARE\Autodesk")
