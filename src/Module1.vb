@@ -710,41 +710,41 @@ Module Module1
     ''' </summary>
     Sub ChangeColor()
         For i As Integer = 0 To Form2.DataGridView1.RowCount - 1
-            Dim result As String = Form2.DataGridView1.Rows(i).Cells(10).Value
-            If result = "Any Solution" Then
+            Dim uValueLimit As String = Form2.DataGridView1.Rows(i).Cells(10).Value
+            If uValueLimit = "Any Solution" Then
             Else
-                result = Val(Form2.DataGridView1.Rows(i).Cells(10).Value)
-                result = result.Replace(".", decimalSeparator).Replace(",", decimalSeparator)
-                Form2.DataGridView1.Rows(i).Cells(10).Value = CDec(result).ToString("N2")
+                uValueLimit = Val(Form2.DataGridView1.Rows(i).Cells(10).Value)
+                uValueLimit = uValueLimit.Replace(".", decimalSeparator).Replace(",", decimalSeparator)
+                Form2.DataGridView1.Rows(i).Cells(10).Value = CDec(uValueLimit).ToString("N2")
             End If
 
 
-            Dim result1 As String = Val(Form2.DataGridView1.Rows(i).Cells(11).Value)
-            result1 = result1.Replace(".", decimalSeparator).Replace(",", decimalSeparator)
-            Form2.DataGridView1.Rows(i).Cells(11).Value = CDec(result1).ToString("N2")
+            Dim currentUValue As String = Val(Form2.DataGridView1.Rows(i).Cells(11).Value)
+            currentUValue = currentUValue.Replace(".", decimalSeparator).Replace(",", decimalSeparator)
+            Form2.DataGridView1.Rows(i).Cells(11).Value = CDec(currentUValue).ToString("N2")
 
-            Dim result2 As String = Form2.DataGridView1.Rows(i).Cells(12).Value
-            If result2 = "Any Solution" Then
+            Dim shgcLimit As String = Form2.DataGridView1.Rows(i).Cells(12).Value
+            If shgcLimit = "Any Solution" Then
             Else
-                result2 = Val(Form2.DataGridView1.Rows(i).Cells(12).Value)
-                result2 = result2.Replace(".", decimalSeparator).Replace(",", decimalSeparator)
-                Form2.DataGridView1.Rows(i).Cells(12).Value = CDec(result2).ToString("N2")
+                shgcLimit = Val(Form2.DataGridView1.Rows(i).Cells(12).Value)
+                shgcLimit = shgcLimit.Replace(".", decimalSeparator).Replace(",", decimalSeparator)
+                Form2.DataGridView1.Rows(i).Cells(12).Value = CDec(shgcLimit).ToString("N2")
             End If
 
-            Dim result3 As String = Val(Form2.DataGridView1.Rows(i).Cells(13).Value)
-            result3 = result3.Replace(".", decimalSeparator).Replace(",", decimalSeparator)
-            Form2.DataGridView1.Rows(i).Cells(13).Value = CDec(result3).ToString("N2")
+            Dim currentShgc As String = Val(Form2.DataGridView1.Rows(i).Cells(13).Value)
+            currentShgc = currentShgc.Replace(".", decimalSeparator).Replace(",", decimalSeparator)
+            Form2.DataGridView1.Rows(i).Cells(13).Value = CDec(currentShgc).ToString("N2")
 
             ' A limit below the actual value flags the pair, e.g. 5.20 against 5.93 is flagged but
             ' equal values are not. AndAlso keeps CDec away from the "Any Solution" text.
-            If result <> "Any Solution" AndAlso CDec(result) < CDec(result1) Then
+            If uValueLimit <> "Any Solution" AndAlso CDec(uValueLimit) < CDec(currentUValue) Then
                 Form2.DataGridView1.Rows(i).Cells(10).Style.BackColor = System.Drawing.Color.MistyRose
                 Form2.DataGridView1.Rows(i).Cells(11).Style.BackColor = System.Drawing.Color.MistyRose
             End If
 
-            If result2 = "Any Solution" Then
+            If shgcLimit = "Any Solution" Then
             Else
-                If CDec(result2) < CDec(result3) Then
+                If CDec(shgcLimit) < CDec(currentShgc) Then
                     Form2.DataGridView1.Rows(i).Cells(12).Style.BackColor = System.Drawing.Color.MistyRose
                     Form2.DataGridView1.Rows(i).Cells(13).Style.BackColor = System.Drawing.Color.MistyRose
                 End If
