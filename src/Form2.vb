@@ -265,13 +265,13 @@ Public Class Form2
         For i = 0 To 0
             ' The loop runs once and places the title 2 units in, at (numRows + 1.5) * cellHeight,
             ' the middle of the top band.
-            Dim textPosition3 As New Vector2(tableOrigin.X, tableOrigin.Y + ((numRows + 2 - i) * cellHeight))
-            Dim textX3 As Double = (tableOrigin.X + 2)
-            Dim textString3 As String = "FENESTRATION CALCULATIONS"
-            Dim textLocation3 As New Vector2(textX3, textPosition3.Y - (cellHeight / 2))
-            Dim text3 As New Text(textString3, textLocation3, textHeight)
-            text3.Alignment = TextAlignment.MiddleLeft
-            dxf.Entities.Add(text3)
+            Dim titleRow As New Vector2(tableOrigin.X, tableOrigin.Y + ((numRows + 2 - i) * cellHeight))
+            Dim titleX As Double = (tableOrigin.X + 2)
+            Dim titleText As String = "FENESTRATION CALCULATIONS"
+            Dim titleLocation As New Vector2(titleX, titleRow.Y - (cellHeight / 2))
+            Dim title As New Text(titleText, titleLocation, textHeight)
+            title.Alignment = TextAlignment.MiddleLeft
+            dxf.Entities.Add(title)
         Next
 
         ' Add table lines
