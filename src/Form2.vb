@@ -736,7 +736,7 @@ Public Class Form2
         Dim currentDate As Date = Date.Now
         ' The request subject begins with today's date as eight digits, year then month then day,
         ' in invariant culture so it does not depend on regional settings.
-        Dim customFormat As String = currentDate.ToString("yyyyMMdd", CultureInfo.InvariantCulture)
+        Dim dateString As String = currentDate.ToString("yyyyMMdd", CultureInfo.InvariantCulture)
 
         Dim dummyForm As New Form With {
         .TopMost = True
@@ -750,7 +750,7 @@ Public Class Form2
             Dim result As DialogResult = MessageBox.Show("Request Activation?", "Confirmation", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
             Me.Enabled = True
             If result = DialogResult.Yes Then
-                Dim url As String = "https://mail.google.com/mail/u/0/?fs=1&to=licensing@plugin-vendor.example&cc=sales@plugin-vendor.example&su=" + customFormat + "_License%20Request&body=Hello%20XA2%20Team%0A%0AMy%20Product%20ID%20is:%20%20" + My.Settings.PC_ID + "%0AMy%20Name%20is:%20%20%20%20%20%20%20%20%20%20%0AMy%20Email%20is:%20%20%20%20%20%20%20%20%20%20%0A%0AI%20am%20interested%20in%20the%20Fenestration%20plugin%20for%20AutoCAD.%0A%0APlease%20send%20me%20your%20fee%20breakdown.&tf=cm"
+                Dim url As String = "https://mail.google.com/mail/u/0/?fs=1&to=licensing@plugin-vendor.example&cc=sales@plugin-vendor.example&su=" + dateString + "_License%20Request&body=Hello%20XA2%20Team%0A%0AMy%20Product%20ID%20is:%20%20" + My.Settings.PC_ID + "%0AMy%20Name%20is:%20%20%20%20%20%20%20%20%20%20%0AMy%20Email%20is:%20%20%20%20%20%20%20%20%20%20%0A%0AI%20am%20interested%20in%20the%20Fenestration%20plugin%20for%20AutoCAD.%0A%0APlease%20send%20me%20your%20fee%20breakdown.&tf=cm"
                 ' Process.Start opens the address with the default handler; the product ID from
                 ' settings is placed in the message body.
                 Process.Start(url)
